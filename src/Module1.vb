@@ -186,7 +186,7 @@ Module Module1
     Public Function CadenaConexion() As String
         Dim builder As New MySql.Data.MySqlClient.MySqlConnectionStringBuilder
 
-        builder.Server = "db.example"
+        builder.Server = My.Settings.servidor_bd
         builder.Database = "archivoparroquia"
         builder.UserID = "usuario_app"
         builder.Password = "YOUR_DB_PASSWORD"
@@ -359,7 +359,7 @@ Module Module1
 
     End Sub
     Public Function getIp() As String
-        Dim req As HttpWebRequest = HttpWebRequest.Create("https://tools.feron.it/php/ip.php")
+        Dim req As HttpWebRequest = HttpWebRequest.Create(My.Settings.url_ip)
         Dim resp As HttpWebResponse
         Dim str As Stream
         Dim read As StreamReader

@@ -43,6 +43,24 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("db.example")>  _
+        Public ReadOnly Property servidor_bd() As String
+            Get
+                Return CType(Me("servidor_bd"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://tools.feron.it/php/ip.php")>  _
+        Public ReadOnly Property url_ip() As String
+            Get
+                Return CType(Me("url_ip"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
