@@ -190,7 +190,6 @@ Module Module1
         builder.Database = "archivoparroquia"
         builder.UserID = "usuario_app"
         builder.Password = "YOUR_DB_PASSWORD"
-        builder.IntegratedSecurity = False
         Return builder.ConnectionString
     End Function
     ''' <summary>
@@ -372,6 +371,7 @@ Module Module1
             str = resp.GetResponseStream
             read = New StreamReader(str)
             dataIP = read.ReadLine
+            resp.Close()
 
             If Len(dataIP) = 0 Then
                 Return "0.0.0.0"

@@ -55,7 +55,7 @@ if [ ! -f "$run/repositorio/DatosProtegidos.jpg" ]; then
         pagina "$texto" "$dir/jpg/$fich.jpg"
         pagina "$texto" "$dir/web/$fich.jpg" -fill '#0003' -pointsize 60 -annotate 45 'MARCA DE AGUA'
     done
-    pagina 'Datos protegidos' "$run/repositorio/DatosProtegidos.jpg" -fill '#a00000'
+    pagina 'Datos protegidos' "$run/repositorio/DatosProtegidos.jpg"
 fi
 
 if ! escucha 8087; then
