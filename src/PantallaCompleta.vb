@@ -61,7 +61,7 @@ Public Class PantallaCompleta
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
-        If CLng(ComboBox1.Text) + 1 <= ComboBox1.Items.Count Then
+        If CLng(ComboBox1.Text) + 1 < ComboBox1.Items.Count Then
             ComboBox1.Text = CDbl(ComboBox1.Text) + 1
         End If
 
