@@ -65,10 +65,11 @@ Public Class Registro
             objCmdSelect.CommandText = "SELECT * FROM Catalogo WHERE (idArchivo = 1)"
             sqlAdapter.Fill(dtSource1)
 
-            ErrorBox.Text = enviar_mail(dtSource1.Rows(0).Item("correo_de"), dtSource1.Rows(0).Item("correo_a"), "Alta de Usuario Gestor Documental", "id Usuario = " + dtSource.Rows(0).Item("id").ToString + vbCrLf + "Nombre = " + dtSource.Rows(0).Item("Nombre") + vbCrLf + "Apellidos = " + dtSource.Rows(0).Item("Apellido1") + " " + dtSource.Rows(0).Item("Apellido2") + vbCrLf + "Usuario =" + dtSource.Rows(0).Item("usuario") + vbCrLf + "Contraseña = " + dtSource.Rows(0).Item("contraseña") + vbCrLf + "Email = " + dtSource.Rows(0).Item("email"))
+            Dim errorCorreo As String = enviar_mail(dtSource1.Rows(0).Item("correo_de"), dtSource1.Rows(0).Item("correo_a"), "Alta de Usuario Gestor Documental", "id Usuario = " + dtSource.Rows(0).Item("id").ToString + vbCrLf + "Nombre = " + dtSource.Rows(0).Item("Nombre") + vbCrLf + "Apellidos = " + dtSource.Rows(0).Item("Apellido1") + " " + dtSource.Rows(0).Item("Apellido2") + vbCrLf + "Usuario =" + dtSource.Rows(0).Item("usuario") + vbCrLf + "Contraseña = " + dtSource.Rows(0).Item("contraseña") + vbCrLf + "Email = " + dtSource.Rows(0).Item("email"))
 
             'Deshacemos la inserción en la base de datos si hubiera habido error en el envío del correo
-            If Not ErrorBox.Text = "" Then
+            If Not errorCorreo = "" Then
+                ErrorBox.Text = errorCorreo
                 If sqlConnection.State = ConnectionState.Closed Then
                     sqlConnection.Open()
                 End If
