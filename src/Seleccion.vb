@@ -134,7 +134,7 @@ Public Class Seleccion
                 PictureBox2.Image = cropBitmap
                 ' PrintImage reads this same file back, so it must be saved before the images are
                 ' disposed.
-                PictureBox2.Image.Save(pathBase & "\img.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+                PictureBox2.Image.Save(IO.Path.Combine(pathBase, "img.jpg"), System.Drawing.Imaging.ImageFormat.Jpeg)
 
                 cropBitmap.Dispose()
                 b.Dispose()
@@ -195,7 +195,7 @@ Public Class Seleccion
 
         Me.Close()
 
-        System.IO.File.Delete(pathBase & "\img.jpg")
+        System.IO.File.Delete(IO.Path.Combine(pathBase, "img.jpg"))
 
     End Sub
 
@@ -255,7 +255,7 @@ Public Class Seleccion
 
         table.Dispose()
 
-        imageSource = pathBase & "\img.jpg"
+        imageSource = IO.Path.Combine(pathBase, "img.jpg")
 
         Dim wc As New System.Net.WebClient()
         Dim bytes As Byte() = wc.DownloadData(imageSource)
