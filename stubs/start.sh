@@ -5,6 +5,7 @@
 # - nginx (stubs/nginx.conf) on 127.0.0.1:8087: the image repository, with a sample page for each
 #   scan, and the IP service;
 # - an SMTP server (aiosmtpd) on 127.0.0.1:25 that writes each mail it receives to stubs/run/correo.txt;
+# - CUPS with a PDF printer, Archivo, the default: without a printer Mono's print preview draws nothing;
 # - Xvfb on display :99.
 # Installs Mono and these servers from Debian's packages when they are missing. Runs as root.
 set -eu
@@ -13,7 +14,7 @@ run=$PWD/run
 mkdir -p "$run/tmp"
 
 missing=""
-for p in mono-complete mariadb-server nginx-light python3-aiosmtpd xvfb imagemagick; do
+for p in mono-complete mariadb-server nginx-light python3-aiosmtpd cups-daemon cups-client printer-driver-cups-pdf xvfb imagemagick; do
     dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"
 done
 if [ -n "$missing" ]; then
@@ -25,7 +26,7 @@ escucha() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
 espera() { for _ in $(seq 60); do escucha "$1" && return; sleep 0.5; done; echo "nothing listens on port $1" >&2; exit 1; }
 sql() { mariadb --no-defaults -S "$run/mysql.sock" -u root "$@"; }
 
-if ! escucha 3306; then
+if ! sql -e 'SELECT 1' >/dev/null 2>&1; then
     rm -rf "$run/db"
     mariadb-install-db --no-defaults --user=root --datadir="$run/db" --lower-case-table-names=1 >"$run/db.log" 2>&1
     setsid mariadbd --no-defaults --user=root --datadir="$run/db" --lower-case-table-names=1 --skip-name-resolve \
@@ -68,7 +69,16 @@ if ! escucha 25; then
     espera 25
 fi
 
-if [ ! -e /tmp/.X11-unix/X99 ]; then
+if ! pgrep -x cupsd >/dev/null; then
+    cupsd
+    sleep 1
+fi
+if ! lpstat -p Archivo >/dev/null 2>&1; then
+    lpadmin -p Archivo -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd
+    lpadmin -d Archivo
+fi
+
+if ! pgrep -f 'Xvfb :99' >/dev/null; then
     setsid Xvfb :99 -screen 0 1280x1024x24 >"$run/xvfb.log" 2>&1 &
     for _ in $(seq 20); do [ -e /tmp/.X11-unix/X99 ] && break; sleep 0.5; done
 fi
