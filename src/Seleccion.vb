@@ -52,6 +52,8 @@ Public Class Seleccion
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 cropX = e.X
                 cropY = e.Y
+                cropWidth = 0
+                cropHeight = 0
 
                 cropPen = New Pen(cropPenColor, cropPenSize)
                 cropPen.DashStyle = Drawing2D.DashStyle.DashDotDot

@@ -16,6 +16,13 @@ Public Class SeleccionTests
         Assert.That(recorte.Button1.Visible)
         Assert.That(IO.File.Exists(fichero))
 
+        ' A click without a drag, over the page's text, crops nothing: the saved crop stays as it was.
+        Dim recortado = IO.File.ReadAllBytes(fichero)
+        For Each evento In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(evento, Oculto).Invoke(recorte.PictureBox1, {New MouseEventArgs(MouseButtons.Left, 1, 180, 260, 0)})
+        Next
+        Assert.That(IO.File.ReadAllBytes(fichero), [Is].EqualTo(recortado))
+
         ' The crop spans the paper's width, centred down the page; the header is drawn over the top.
         Dim hoja = Imprimir(AddressOf recorte.PrintImage)
         Dim centro = hoja.GetPixel(425, 550)
