@@ -50,6 +50,7 @@ Public Class Registro
             sqlCmd.Parameters.AddWithValue("@corr", Trim(correo.Text))
             sqlCmd.ExecuteNonQuery()
             sqlCmd.Dispose()
+            sqlConnection.Close()
 
             ErrorBox.Text = "Alta de usuario correcta. En las próximas horas recibirás en el correo electrónico asociado a tu usuario la activación de tu cuenta."
 
