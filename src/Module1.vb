@@ -251,6 +251,7 @@ Module Module1
                             If Directory.Exists(pathBase) And File.Exists(pathBD) Then
                                 p = True
                                 define_repositorio = True
+                                txt.Close()
                                 Exit For
                             End If
                             Exit Do
