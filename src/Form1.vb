@@ -89,6 +89,7 @@ Public Class Form1
 
         Dim webClient As New System.Net.WebClient
         Dim imageBytes As Byte() = webClient.DownloadData(Dame_imagen(tbl1(i).idarchivo, tbl1(i).idDoc, tbl1(i).idFich, i, pagina))
+        webClient.Dispose()
 
         If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         ' The stream stays open for as long as the bitmap read from it is in use.

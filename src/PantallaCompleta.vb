@@ -98,6 +98,7 @@ Public Class PantallaCompleta
 
         Dim webClient As New System.Net.WebClient
         Dim imageBytes As Byte() = webClient.DownloadData(cadena)
+        webClient.Dispose()
         Dim ms As New MemoryStream(imageBytes)
         '------------------------------------------------------------------------------------------
 
@@ -124,9 +125,11 @@ Public Class PantallaCompleta
             .ShowNetwork = False
             .PrinterSettings = PrintSettings
             If .ShowDialog <> Windows.Forms.DialogResult.OK Then
+                .Dispose()
                 Exit Sub
             End If
             PrintSettings = .PrinterSettings
+            .Dispose()
         End With
         Dim pd As New PrintDocument
         ' Form1.PrintImage draws each printed page.
@@ -136,6 +139,8 @@ Public Class PantallaCompleta
         dlg.Document = pd
         dlg.Text = "Previsualizar página"
         dlg.ShowDialog()
+        dlg.Dispose()
+        pd.Dispose()
 
         '-----------Fin Imprimir-----------------
 

@@ -76,8 +76,10 @@ Public Class Seleccion
                 PictureBox1.Refresh()
                 cropWidth = e.X - cropX
                 cropHeight = e.Y - cropY
-                PictureBox1.CreateGraphics().DrawRectangle(cropPen, cropX, cropY, cropWidth, cropHeight)
-                PictureBox1.CreateGraphics().FillRectangle(Brushes.Transparent, cropX, cropY, cropWidth, cropHeight)
+                Dim g As Graphics = PictureBox1.CreateGraphics()
+                g.DrawRectangle(cropPen, cropX, cropY, cropWidth, cropHeight)
+                g.FillRectangle(Brushes.Transparent, cropX, cropY, cropWidth, cropHeight)
+                g.Dispose()
             End If
         Catch ex As Exception
             If Err.Number = 5 Then
@@ -324,6 +326,8 @@ Public Class Seleccion
             e.Graphics.DrawString("Encargado del Archivo: " + table.Rows(0).Item("Encargado") + ", " + Date.Today.ToString("D"), sf, Brushes.Black, leftM, topM)
 
             table.Dispose()
+            sf.Dispose()
+            lf.Dispose()
 
         End If  'end landscape=false
         adapter.Dispose()
