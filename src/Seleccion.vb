@@ -113,8 +113,8 @@ Public Class Seleccion
                 ' The factor maps Zoom-mode control coordinates to image pixels; for a
                 ' 1090-pixel-wide image in the 545-wide box it is 2 × 1.025 = 2.05, so cropX 100
                 ' becomes about 199 after the /1.03 below.
-                Dim factor As Double = CDbl(PictureBox1.Image.Width / PictureBox1.Width) * 1.025
-                Dim factorH As Double = CDbl(PictureBox1.Image.Height / PictureBox1.Height) * 1.025
+                Dim factor As Double = PictureBox1.Image.Width / PictureBox1.Width * 1.025
+                Dim factorH As Double = PictureBox1.Image.Height / PictureBox1.Height * 1.025
 
                 'Define the area to be cropped
                 Dim area As Rectangle = New Rectangle(cropX * factor / 1.03, cropY * factorH / 1.03, cropWidth * factor, cropHeight * factorH)
@@ -292,14 +292,12 @@ Public Class Seleccion
         ' ' '' Need to re-calibrate
         If e.PageSettings.Landscape = False Then    '' Only when top is portrait mode, if landscape mode nothing to do
 
-            Dim subt As Single
             ' The header starts at the hard margins and is drawn over the top of the page, even
             ' over the image.
             Dim topM As Single = e.PageSettings.HardMarginY
             Dim leftM As Single = e.PageSettings.HardMarginX
 
             Dim sf As Font = New Font("Arial", 10, FontStyle.Italic)
-            subt = CSng(sf.GetHeight(e.Graphics))
             Dim lf As Font = New Font("Arial", 12, FontStyle.Bold)
 
             ' The ComboBox text must be numeric or this conversion throws.
