@@ -93,8 +93,7 @@ Public Class PantallaCompleta
         If Form1.ListBox3.SelectedIndex >= 0 Then x_1 = Form1.ListBox3.SelectedIndex
         ' The page number is the selected index, which equals the item value because items are
         ' added in order from 0.
-        Dim paginanum As Long = ComboBox1.SelectedIndex
-        cadena = Dame_imagen(tbl1(x_1).idarchivo, tbl1(x_1).idDoc, tbl2(ComboBox1.SelectedIndex).id, x_1, paginanum)
+        cadena = Dame_imagen(tbl1(x_1).idarchivo, tbl1(x_1).idDoc, tbl2(ComboBox1.SelectedIndex).id, x_1, ComboBox1.SelectedIndex)
 
         Dim webClient As New System.Net.WebClient
         Dim imageBytes As Byte() = webClient.DownloadData(cadena)

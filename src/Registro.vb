@@ -6,7 +6,6 @@ Public Class Registro
         Dim objConnection As New MySqlConnection()
         Dim dtSource As New DataTable
         Dim dtSource1 As New DataTable
-        Dim dtSource2 As New DataTable
         Dim objCmdSelect As MySqlCommand
         Dim strConexion As String
 
