@@ -75,13 +75,13 @@ Public Class Usuarios
     End Sub
 
     Private Sub Nusuario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Nusuario.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Clave.Focus()
         End If
     End Sub
 
     Private Sub Clave_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Clave.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Button2.Focus()
             Button2_Click(sender, e)
         End If
